@@ -1,0 +1,2 @@
+Partial Class frmUnused
+End Class
