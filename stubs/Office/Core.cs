@@ -1,5 +1,5 @@
-// Stand-in for Office Core and Extensibility (host programs' type libraries): the types that the
-// add-in implements or reads, as it calls them.
+// Stand-in for Office Core (a host program's type library): the types that the add-in implements
+// or reads, as it calls them. Extensibility comes from NuGet (Microsoft.VisualStudio.Interop).
 using System;
 
 namespace Microsoft.Office.Core
@@ -22,22 +22,5 @@ namespace Microsoft.Office.Core
     {
         msoAutoShape = 1,
         msoOLEControlObject = 12,
-    }
-}
-
-namespace Extensibility
-{
-    public enum ext_ConnectMode { ext_cm_AfterStartup = 0, ext_cm_Startup = 1, ext_cm_External = 2, ext_cm_CommandLine = 3 }
-
-    public enum ext_DisconnectMode { ext_dm_HostShutdown = 0, ext_dm_UserClosed = 1 }
-
-    /// <summary>The interface through which an Office host starts and stops a COM add-in.</summary>
-    public interface IDTExtensibility2
-    {
-        void OnConnection(object Application, ext_ConnectMode ConnectMode, object AddInInst, ref Array custom);
-        void OnDisconnection(ext_DisconnectMode RemoveMode, ref Array custom);
-        void OnAddInsUpdate(ref Array custom);
-        void OnStartupComplete(ref Array custom);
-        void OnBeginShutdown(ref Array custom);
     }
 }

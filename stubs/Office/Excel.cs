@@ -376,6 +376,36 @@ namespace Microsoft.Office.Interop.Excel
         public float Left { get; set; }
         public float Top { get; set; }
         public bool Connector => false;
+        public FillFormat Fill { get; } = new FillFormat();
+        public TextEffectFormat TextEffect { get; } = new TextEffectFormat();
+        public TextFrame TextFrame { get; } = new TextFrame();
+    }
+
+    public class FillFormat
+    {
+        public ColorFormat ForeColor { get; } = new ColorFormat();
+        public ColorFormat BackColor { get; } = new ColorFormat();
+    }
+
+    public class ColorFormat
+    {
+        public int RGB { get; set; }
+    }
+
+    public class TextEffectFormat
+    {
+        public string Text { get; set; } = "";
+    }
+
+    public class TextFrame
+    {
+        readonly Characters text = new Characters();
+        public Characters Characters(object Start = null, object Length = null) => text;
+    }
+
+    public class Characters
+    {
+        public string Text { get; set; } = "";
     }
 
     public class OLEObjects : IEnumerable

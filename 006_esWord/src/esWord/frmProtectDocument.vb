@@ -30,6 +30,35 @@ Partial Friend Class frmProtectDocument
 		
 	End Sub
 	
+	'Protects the document for the chosen kind of change, with the password, which is required.
+	'The designer's constructor hands cmdOK's Click to this procedure.
+	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+		
+		On Error GoTo ErrHandler
+		If Trim(txtPassword.Text) = vbNullString Then
+			MsgBox(My.Resources.ResourceManager.GetString("str" & CStr(Section.lngLangIndex + 37)), MsgBoxStyle.Information, My.Resources.ResourceManager.GetString("str" & CStr(Section.lngLangIndex + 40)))
+			txtPassword.Text = vbNullString
+			txtPassword.Focus()
+			Exit Sub
+		End If
+		
+		If optTrackedChanges.Checked Then
+			WordObj.ActiveDocument.Protect(Word.WdProtectionType.wdAllowOnlyRevisions, True, txtPassword.Text)
+		ElseIf optComments.Checked Then
+			WordObj.ActiveDocument.Protect(Word.WdProtectionType.wdAllowOnlyComments, True, txtPassword.Text)
+		Else
+			WordObj.ActiveDocument.Protect(Word.WdProtectionType.wdAllowOnlyFormFields, True, txtPassword.Text)
+		End If
+		
+		Section.Cancelled = False
+		Me.Close()
+		Exit Sub
+		
+ErrHandler: 
+		MsgBox(Err.Description, MsgBoxStyle.Information, My.Resources.ResourceManager.GetString("str" & CStr(Section.lngLangIndex + 40)))
+		
+	End Sub
+	
 	Private Sub frmProtectDocument_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		
 		Me.AutoScaleMode = Windows.Forms.AutoScaleMode.Dpi
