@@ -174,7 +174,7 @@ namespace OfficeHost
                 for (int r = 0; r < grid.RowCount; r++)
                     for (int c = 0; c < grid.ColumnCount; c++)
                         grid[c, r].Value = ((Excel.Range)ActiveSheet.Cells[r + 1, c + 1]).Text;
-                status.Text = (ActiveSheet.ProtectDrawingObjects ? "Sheet protected" : "Sheet not protected") + "   " + excel.StatusBar;
+                status.Text = (ActiveSheet.ProtectDrawingObjects ? "Sheet protected" : "Sheet not protected") + "   " + (excel.StatusBar as string);
                 foreach (Excel.OLEObject ole in ActiveSheet.OLEObjects)
                     AddField(ole.Name, (Control)ole.Object, () => ole.Verb(), ole.Selected);
             }

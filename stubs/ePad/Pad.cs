@@ -169,8 +169,11 @@ namespace AxEPADINKCTRLLib
             base.Dispose(disposing);
         }
 
-        internal string[] ScreenButtons => open ? buttons : new string[0];
-        internal bool IsOpen => open;
+        /// <summary>What the pad's screen shows: its id, text and buttons (none while the connection is closed).</summary>
+        public int ScreenID => open ? screenId : 0;
+        public string ScreenText => open ? text : "";
+        public string[] ScreenButtons => open ? buttons : new string[0];
+        public bool IsOpen => open;
 
         internal Rectangle ButtonRect(int i)
         {
