@@ -3,11 +3,13 @@
 set -u
 cd "$(dirname "$0")"
 dotnet build Suite.slnx -nologo -v:q || { echo "0 passed, 1 failed (build)"; exit 1; }
-runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
+runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472
 passed=0
 failed=0
 for dll in tests/*.Tests/bin/Debug/net48/*.Tests.dll; do
-    log=$(cd "$(dirname "$dll")" && xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$(basename "$dll")" -noshadow 2>&1)
+    # The runner sits beside the tests, so that the programs' folder (Application.StartupPath) is theirs.
+    cp "$runner"/* "$(dirname "$dll")"/
+    log=$(cd "$(dirname "$dll")" && xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe "$(basename "$dll")" -noshadow 2>&1)
     echo "$log" | grep -E "\[FAIL\]|Total:" 
     summary=$(echo "$log" | grep -oE "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" | tail -1)
     if [ -z "$summary" ]; then
