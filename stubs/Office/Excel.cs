@@ -39,7 +39,14 @@ namespace Microsoft.Office.Interop.Excel
         /// <summary>The chart sheets of the active workbook; text workbooks have none.</summary>
         public Sheets Charts => new Sheets(ActiveWorkbook, new List<object>());
 
-        public void Quit() => Running.Unregister("Excel.Application", this);
+        /// <summary>Ends Excel: the controls embedded in its workbooks go with it.</summary>
+        public void Quit()
+        {
+            foreach (Workbook book in Workbooks)
+                foreach (Worksheet sheet in book.sheets.OfType<Worksheet>())
+                    foreach (OLEObject ole in sheet.OLEObjects) (ole.Object as IDisposable)?.Dispose();
+            Running.Unregister("Excel.Application", this);
+        }
     }
 
     public class Workbooks : IEnumerable

@@ -175,7 +175,9 @@ namespace Microsoft.Office.Interop.Word
 
         public void Close(object SaveChanges = null)
         {
-            if (Application.BeforeClose(this)) Application.Documents.Remove(this);
+            if (!Application.BeforeClose(this)) return;
+            Application.Documents.Remove(this);
+            foreach (InlineShape s in shapes) (s.OLEFormat.Object as IDisposable)?.Dispose();
         }
 
         /// <summary>The document as the text file holds it.</summary>

@@ -45,8 +45,11 @@ namespace eSignStandIn
         public eSign3._CrossStatus Cross { get; set; }
         public bool ShowSignerName { get; set; }
         public string SignDlgCaption { get; set; } = "Sign";
-        public string TagData { get; set; } = "";
-        public string AppID { get; set; } = "";
+        string tagData = "", appId = "";
+
+        /// <summary>Texts kept for the document that embeds the control; as a COM string, Nothing is empty.</summary>
+        public string TagData { get => tagData; set => tagData = value ?? ""; }
+        public string AppID { get => appId; set => appId = value ?? ""; }
 
         /// <summary>The document's identifier that the host's component gave at signing.</summary>
         public string DocID { get; private set; } = "";

@@ -21,6 +21,7 @@ namespace TestSupport
         {
             var seen = new HashSet<Form>(Application.OpenForms.Cast<Form>());
             var messages = new List<string>();
+            var opened = new List<Form>();
             int next = 0;
             using (var timer = new Timer { Interval = 50 })
             {
@@ -28,6 +29,7 @@ namespace TestSupport
                 {
                     foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Visible && f.Modal && seen.Add(f)).ToList())
                     {
+                        opened.Add(f);
                         string text = MessageText(f);
                         if (text != null) { messages.Add(text); f.BeginInvoke((Action)f.Close); }
                         else if (next < answers.Length) { Action<Form> answer = answers[next++]; f.BeginInvoke((Action)(() => answer(f))); }
@@ -37,6 +39,9 @@ namespace TestSupport
                 timer.Start();
                 step();
             }
+            // Windows shown with ShowDialog stay undisposed; Mono's finalizer of such a form can
+            // touch forms that are gone by then, so they are disposed here.
+            foreach (Form f in opened) f.Dispose();
             return messages;
         }
 

@@ -12,12 +12,14 @@ Public Module Ui
     Public Function Run(ByVal [step] As Action, ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
         Dim seen As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim messages As New List(Of String)
+        Dim opened As New List(Of Form)
         Dim [next] As Integer = 0
         Using timer As New Timer With {.Interval = 50}
             AddHandler timer.Tick,
                 Sub()
                     For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Visible AndAlso w.Modal AndAlso seen.Add(w)).ToList()
                         Dim window As Form = f
+                        opened.Add(window)
                         Dim text As String = MessageText(window)
                         If text IsNot Nothing Then
                             messages.Add(text)
@@ -34,6 +36,11 @@ Public Module Ui
             timer.Start()
             [step]()
         End Using
+        ' Windows shown with ShowDialog stay undisposed; Mono's finalizer of such a form can touch
+        ' forms that are gone by then, so they are disposed here.
+        For Each f As Form In opened
+            f.Dispose()
+        Next
         Return messages
     End Function
 
