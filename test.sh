@@ -9,7 +9,7 @@ failed=0
 for dll in tests/*.Tests/bin/Debug/net48/*.Tests.dll; do
     # The runner sits beside the tests, so that the programs' folder (Application.StartupPath) is theirs.
     cp "$runner"/* "$(dirname "$dll")"/
-    log=$(cd "$(dirname "$dll")" && xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe "$(basename "$dll")" -noshadow 2>&1)
+    log=$(cd "$(dirname "$dll")" && timeout 900 xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe "$(basename "$dll")" -noshadow 2>&1)
     echo "$log" | grep -E "\[FAIL\]|Total:" 
     summary=$(echo "$log" | grep -oE "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" | tail -1)
     if [ -z "$summary" ]; then
