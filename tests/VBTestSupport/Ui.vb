@@ -76,6 +76,12 @@ Public Module Ui
         Press(window, "OK")
     End Sub
 
+    ''' <summary>Presses a key while the control has the focus, as the keyboard does.</summary>
+    Public Sub Key(ByVal c As Control, ByVal key As Keys)
+        Dim down As Message = Message.Create(c.Handle, &H100, CType(key, IntPtr), IntPtr.Zero)
+        GetType(Control).GetMethod("WndProc", AnyMember).Invoke(c, New Object() {down})
+    End Sub
+
     Private Sub Mouse(ByVal c As Control, ByVal handler As String, ByVal x As Integer, ByVal y As Integer)
         GetType(Control).GetMethod(handler, AnyMember).Invoke(c, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
     End Sub

@@ -94,6 +94,17 @@ Public Class esExcelTests
     End Sub
 
     <Fact>
+    Public Sub H1_F1_in_the_Authenticate_window_shows_its_help()
+        Dim messages = SignNow(Sub(w)
+                                   Ui.Key(Ui.Field(Of CheckedListBox)(w, "_lstSections"), Keys.F1)
+                                   Ui.Press(w, "&Cancel")
+                               End Sub)
+
+        Assert.Single(messages)
+        Assert.StartsWith("Authenticate sheets : ", messages(0))
+    End Sub
+
+    <Fact>
     Public Sub H1_A_signed_control_verifies_until_one_of_its_sheets_changes()
         SignNow(Sub(w) Choose(w, 1, 3))
         Dim ole As Excel.OLEObject = Sheet(1).OLEObjects(1)

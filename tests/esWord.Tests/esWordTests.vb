@@ -112,6 +112,20 @@ Public Class esWordTests
     End Sub
 
     <Fact>
+    Public Sub F1_F1_in_the_Authenticate_and_Secure_window_shows_its_help()
+        ShowAuthenticateWindow()
+
+        Dim messages = Ui.Run(AddressOf component.InsertSignBlock,
+            Sub(w)
+                Ui.Key(Ui.Field(Of CheckedListBox)(w, "_lstSections"), Keys.F1)
+                Ui.Press(w, "Cancel")
+            End Sub)
+
+        Assert.Single(messages)
+        Assert.StartsWith("1. Authenticate Sections", messages(0))
+    End Sub
+
+    <Fact>
     Public Sub F2_Protect_Document_protects_for_the_chosen_kind_and_requires_a_password()
         Dim messages = Ui.Run(AddressOf component.ProtectDocument,
             Sub(w)

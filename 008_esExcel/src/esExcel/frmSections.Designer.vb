@@ -162,6 +162,7 @@ Namespace esExcel
         'frmSections
         '
         Me.AcceptButton = Me.cmdOK
+        Me.KeyPreview = True
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Control
