@@ -220,6 +220,8 @@ using System.IO;
             // GetHdc locks its Graphics until ReleaseHdc.
             myGraphics.ReleaseHdc(myDC);
             memoryGraphics.ReleaseHdc(memoryDC);
+            memoryGraphics.Dispose();
+            myGraphics.Dispose();
         }
 
         private void PrintDoc1_PrintPage(object sender, System.Drawing.Printing.PrintPageEventArgs e)
@@ -229,7 +231,6 @@ using System.IO;
             // The bitmap is disposed after drawing, so every Print must be preceded by
             // BuildFormImage.
             memImage.Dispose();
-            g.Dispose();
             // The whole form fits on one page.
             e.HasMorePages = false;
         }

@@ -137,7 +137,6 @@ Public Class frmSDKSample
         ' cmdPrint_Click does this on each click.
         g.DrawImage(memImage, 0, 0)
         memImage.Dispose()
-        g.Dispose()
         e.HasMorePages = False
     End Sub
 
@@ -173,6 +172,8 @@ Public Class frmSDKSample
         ' again.
         myGraphics.ReleaseHdc(dc1)
         memoryGraphics.ReleaseHdc(dc2)
+        memoryGraphics.Dispose()
+        myGraphics.Dispose()
     End Sub
 
     Private Sub frmSDKSample_Load(ByVal sender As Object, ByVal e As System.EventArgs)

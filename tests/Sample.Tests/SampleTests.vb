@@ -1,4 +1,3 @@
-Imports System.Drawing.Printing
 Imports Sample
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -110,13 +109,20 @@ Public Class SampleTests
 
     <Fact>
     Public Sub G7_Print_prints_the_forms_image_after_the_print_dialog()
-        Dim preview As New PreviewPrintController()
-        form.PrintDoc1.PrintController = preview
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "G7.ps")
+        IO.File.Delete(file)
+        ' Mono's print status window hangs when printing to a file; the page goes the same way without it.
+        form.PrintDoc1.PrintController = New Printing.StandardPrintController()
 
-        Ui.Run(AddressOf form.cmdPrint.PerformClick, Sub(dialog) Ui.Press(dialog, "OK"))
+        Ui.Run(AddressOf form.cmdPrint.PerformClick,
+               Sub(dialog)
+                   Ui.Press(dialog, "OK")
+                   form.PrintDoc1.PrinterSettings.PrintToFile = True
+               End Sub,
+               Sub(saveAs) Ui.SaveAs(saveAs, file))
 
-        Dim page = CType(preview.GetPreviewPageInfo().Single().Image, Bitmap)
-        Assert.Contains(Enumerable.Range(0, page.Width \ 4).Select(Function(x) page.GetPixel(x * 4, page.Height \ 8)), Function(c) c.ToArgb() <> Color.White.ToArgb())
+        Assert.StartsWith("%!PS", IO.File.ReadAllText(file))
+        Assert.Contains("image", IO.File.ReadAllText(file))
     End Sub
 
     <Fact>

@@ -63,6 +63,13 @@ namespace TestSupport
         /// <summary>Clicks the window's button that shows this text.</summary>
         public static void Press(Control window, string text) => All(window).OfType<Button>().First(b => b.Text == text).PerformClick();
 
+        /// <summary>Answers a Save As window with this file name.</summary>
+        public static void SaveAs(Form window, string file)
+        {
+            All(window).OfType<ComboBox>().First(c => c.DropDownStyle == ComboBoxStyle.DropDown).Text = file;
+            Press(window, "Save");
+        }
+
         /// <summary>Draws a stroke on the signing window's ink pad, then presses its accepting button.</summary>
         public static void Sign(Form window, string accept = "OK")
         {

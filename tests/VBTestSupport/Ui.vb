@@ -65,6 +65,12 @@ Public Module Ui
         All(window).OfType(Of Button)().First(Function(b) b.Text = text).PerformClick()
     End Sub
 
+    ''' <summary>Answers a Save As window with this file name.</summary>
+    Public Sub SaveAs(ByVal window As Form, ByVal file As String)
+        All(window).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+        Press(window, "Save")
+    End Sub
+
     ''' <summary>Draws a stroke on the signing window's ink pad, then presses its accepting button.</summary>
     Public Sub Sign(ByVal window As Form)
         Dim pad As Control = All(window).First(Function(c) c.GetType().Name = "InkPad")

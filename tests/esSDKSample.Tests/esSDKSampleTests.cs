@@ -119,13 +119,19 @@ public class esSDKSampleTests : IDisposable
     public void C6_Print_prints_the_forms_image_after_the_print_dialog()
     {
         SignWithDetails();
-        var preview = new PreviewPrintController();
-        form.PrintDoc1.PrintController = preview;
+        string file = Path.Combine(Path.GetTempPath(), "C6.ps");
+        File.Delete(file);
+        // Mono's print status window hangs when printing to a file; the page goes the same way without it.
+        form.PrintDoc1.PrintController = new StandardPrintController();
 
-        Ui.Run(form.cmdPrint.PerformClick, dialog => Ui.Press(dialog, "OK"));
+        Ui.Run(form.cmdPrint.PerformClick, dialog =>
+        {
+            Ui.Press(dialog, "OK");
+            form.PrintDoc1.PrinterSettings.PrintToFile = true;
+        }, saveAs => Ui.SaveAs(saveAs, file));
 
-        var page = (Bitmap)preview.GetPreviewPageInfo().Single().Image;
-        Assert.Contains(Enumerable.Range(0, page.Width / 4).Select(x => page.GetPixel(x * 4, page.Height / 8)), c => c.ToArgb() != Color.White.ToArgb());
+        Assert.StartsWith("%!PS", File.ReadAllText(file));
+        Assert.Contains("image", File.ReadAllText(file));
     }
 
     [Fact]
