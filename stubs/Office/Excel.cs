@@ -286,7 +286,6 @@ namespace Microsoft.Office.Interop.Excel
         public object Formula { get => First.Text; set => SetText(Convert.ToString(value)); }
         public object Value { get => First.Text; set => SetText(Convert.ToString(value)); }
         public string Text => First.Text;
-        public bool HasFormula => First.Text.StartsWith("=");
 
         public bool Hidden
         {

@@ -9,7 +9,7 @@ using Microsoft.VisualBasic.CompilerServices;
 
 namespace OfficeStandIn
 {
-    public static class Running
+    static class Running
     {
         static readonly Dictionary<string, object> apps = new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase);
 

@@ -51,7 +51,7 @@ namespace AxEPADINKCTRLLib
     public class AxPad : Control, ISupportInitialize
     {
         /// <summary>The event id of each button on the pad: Back 6, Next 7, Sign 8, Cancel 9.</summary>
-        public static readonly Dictionary<string, int> EventIds = new Dictionary<string, int>
+        static readonly Dictionary<string, int> EventIds = new Dictionary<string, int>
         {
             ["OK"] = 1, ["Clear"] = 2, ["Yes"] = 3, ["No"] = 4, ["Accept"] = 5,
             ["Back"] = 6, ["Next"] = 7, ["Sign"] = 8, ["Cancel"] = 9, ["Decline"] = 10,
