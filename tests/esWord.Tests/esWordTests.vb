@@ -100,13 +100,18 @@ Public Class esWordTests
     Public Sub F1_Freezing_with_an_empty_password_is_refused_and_Cancel_inserts_nothing()
         ShowAuthenticateWindow()
 
+        Dim colours As New List(Of Color)
         Dim messages = Ui.Run(AddressOf component.InsertSignBlock,
             Sub(w)
                 Ui.Field(Of CheckBox)(w, "_chkFreezeDoc").CheckState = CheckState.Checked
+                colours.Add(Ui.Field(Of TextBox)(w, "_txtPassword").BackColor)
                 Ui.Press(w, "OK")
+                Ui.Field(Of CheckBox)(w, "_chkFreezeDoc").CheckState = CheckState.Unchecked
+                colours.Add(Ui.Field(Of TextBox)(w, "_txtPassword").BackColor)
                 Ui.Press(w, "Cancel")
             End Sub)
 
+        Assert.Equal({SystemColors.Window, SystemColors.Control}, colours)
         Assert.Equal({"Please enter the password."}, messages)
         Assert.Equal(0, doc.InlineShapes.Count)
     End Sub
@@ -127,14 +132,17 @@ Public Class esWordTests
 
     <Fact>
     Public Sub F2_Protect_Document_protects_for_the_chosen_kind_and_requires_a_password()
+        Dim size As Size
         Dim messages = Ui.Run(AddressOf component.ProtectDocument,
             Sub(w)
+                size = w.ClientSize
                 Ui.Press(w, "OK")
                 Ui.Field(Of RadioButton)(w, "_optComments").Checked = True
                 Ui.Field(Of TextBox)(w, "_txtPassword").Text = "secret"
                 Ui.Press(w, "OK")
             End Sub)
 
+        Assert.Equal(New Size(220, 212), size)
         Assert.Equal({"Please enter the password."}, messages)
         Assert.Equal(Word.WdProtectionType.wdAllowOnlyComments, doc.ProtectionType)
         Assert.False(Section.Cancelled)

@@ -211,7 +211,7 @@ Partial Class frmProtectDocument
 		'frmProtectDocument
 		'
 		Me.AcceptButton = Me.cmdOK
-		Me.AutoScaleDimensions = New System.Drawing.SizeF(9.0!, 18.0!)
+		Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 11.0!)
 		Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
 		Me.BackColor = System.Drawing.SystemColors.Control
 		Me.CancelButton = Me.cmdCancel

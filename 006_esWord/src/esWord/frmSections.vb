@@ -16,12 +16,12 @@ Friend Class frmSections
 		'If the check value is checked then enable text field
 		If chkFreezeDoc.CheckState = System.Windows.Forms.CheckState.Checked And Section.DocProtectionType = Microsoft.Office.Interop.Word.WdProtectionType.wdNoProtection Then
 			txtPassword.Enabled = True
-			' These are OLE system colours, so the box follows the Windows theme: window
+			' These are system colours, so the box follows the theme: window
 			' background when enabled, control face when disabled.
-			txtPassword.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+			txtPassword.BackColor = System.Drawing.SystemColors.Window
 		Else
 			txtPassword.Enabled = False
-			txtPassword.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+			txtPassword.BackColor = System.Drawing.SystemColors.Control
 		End If
 		
 	End Sub
