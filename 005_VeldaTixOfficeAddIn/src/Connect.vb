@@ -413,38 +413,6 @@ ErrHandler:
         End If
     End Sub
 
-    Private Sub WordApp_DocumentBeforeClose(Doc As Word.Document, ByRef Cancel As Boolean) Handles WordApp.DocumentBeforeClose
-        On Error GoTo ErrHandler
-
-        Dim strValueOnClose As String
-        ' As for saving and printing, verification runs only when the value is exactly "True".
-        GetKeyValue("Software\VeldaTix\Desktop\8.0\Plug-in Settings\Word", "ValidateOnClose", strValueOnClose)
-
-        If strValueOnClose <> "True" Then
-            Exit Sub
-        End If
-
-        Dim objOffice As Object
-        objOffice = CreateObject("esWord.eSignWord")
-
-        ' Closing is never cancelled here. Verification only reports, and the document closes.
-        If Not objOffice Is Nothing Then
-            objOffice.SetMSWordObject(WordApp)
-            objOffice.VerifyAllSigns()
-        Else
-            Exit Sub
-        End If
-
-        objOffice = Nothing
-        Exit Sub
-ErrHandler:
-        If Err.Number = 429 Then
-            MsgBox("Some of the components of VeldaTix Desktop are not installed properly." & vbCrLf & "Run the VeldaTix Desktop setup again and repair the installation.", MsgBoxStyle.Information, "VeldaTix")
-        Else
-            MsgBox(Err.Number & " : : " & Err.Description, MsgBoxStyle.Information, "VeldaTix")
-        End If
-    End Sub
-
     ''' <summary>
     ''' Requires an open document, since ActiveDocument is read without a check. Only embedded
     ''' OLE objects of the eSign class with IsSigned equal to 0 are counted. With no such

@@ -30,7 +30,6 @@ namespace Microsoft.Office.Interop.Word
 
     public delegate void ApplicationEvents4_DocumentBeforePrintEventHandler(Document Doc, ref bool Cancel);
     public delegate void ApplicationEvents4_DocumentBeforeSaveEventHandler(Document Doc, ref bool SaveAsUI, ref bool Cancel);
-    public delegate void ApplicationEvents4_DocumentBeforeCloseEventHandler(Document Doc, ref bool Cancel);
 
     public class Application
     {
@@ -49,7 +48,6 @@ namespace Microsoft.Office.Interop.Word
 
         public event ApplicationEvents4_DocumentBeforePrintEventHandler DocumentBeforePrint;
         public event ApplicationEvents4_DocumentBeforeSaveEventHandler DocumentBeforeSave;
-        public event ApplicationEvents4_DocumentBeforeCloseEventHandler DocumentBeforeClose;
 
         /// <summary>Raised when the document's view must be drawn again (the host listens).</summary>
         public event EventHandler ScreenRefreshed;
@@ -73,13 +71,6 @@ namespace Microsoft.Office.Interop.Word
         {
             bool saveAsUI = false, cancel = false;
             DocumentBeforeSave?.Invoke(doc, ref saveAsUI, ref cancel);
-            return !cancel;
-        }
-
-        internal bool BeforeClose(Document doc)
-        {
-            bool cancel = false;
-            DocumentBeforeClose?.Invoke(doc, ref cancel);
             return !cancel;
         }
     }
@@ -175,7 +166,6 @@ namespace Microsoft.Office.Interop.Word
 
         public void Close(object SaveChanges = null)
         {
-            if (!Application.BeforeClose(this)) return;
             Application.Documents.Remove(this);
             foreach (InlineShape s in shapes) (s.OLEFormat.Object as IDisposable)?.Dispose();
         }

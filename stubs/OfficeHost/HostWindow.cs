@@ -3,7 +3,7 @@
 // ProgId as Office does, connects it, builds the ribbon's buttons from the add-in's XML, and shows
 // the document (editable unless protected) with its signature fields. A double-click on a field
 // activates it. Save and Print raise Word's DocumentBeforeSave and DocumentBeforePrint; closing
-// raises DocumentBeforeClose, then disconnects the add-in.
+// disconnects the add-in, then quits Word or Excel.
 using System;
 using System.Drawing;
 using System.Linq;
@@ -196,11 +196,6 @@ namespace OfficeHost
 
         protected override void OnFormClosing(FormClosingEventArgs e)
         {
-            if (document != null && word.Documents.Count > 0)
-            {
-                Try(() => document.Close());
-                if (word.Documents.Count > 0) { e.Cancel = true; return; }
-            }
             Array custom = new object[0];
             var extensibility = (IDTExtensibility2)addIn;
             extensibility.OnBeginShutdown(ref custom);

@@ -201,18 +201,15 @@ Public Class ConnectTests
     <Theory>
     <InlineData("ValidateOnSave")>
     <InlineData("ValidateOnPrint")>
-    <InlineData("ValidateOnClose")>
-    Public Sub E5_Saving_printing_and_closing_verify_the_signatures_only_when_the_setting_is_True(ByVal setting As String)
+    Public Sub E5_Saving_and_printing_verify_the_signatures_only_when_the_setting_is_True(ByVal setting As String)
         StartWord()
         addIn.MSWordInsertSignatureField(Button)
         SignField(1)
         doc.Sections(1).Range.Text = "Other terms"
-        ' The document is neither printed nor closed: a handler after the add-in's cancels.
+        ' The document is not printed: a handler after the add-in's cancels.
         Dim keepPrinting As Word.ApplicationEvents4_DocumentBeforePrintEventHandler = Sub(d As Word.Document, ByRef cancel As Boolean) cancel = True
-        Dim keepOpen As Word.ApplicationEvents4_DocumentBeforeCloseEventHandler = Sub(d As Word.Document, ByRef cancel As Boolean) cancel = True
         AddHandler word.DocumentBeforePrint, keepPrinting
-        AddHandler word.DocumentBeforeClose, keepOpen
-        Dim act As Action = If(setting = "ValidateOnSave", AddressOf doc.Save, If(setting = "ValidateOnPrint", AddressOf doc.PrintOut, Sub() doc.Close()))
+        Dim act As Action = If(setting = "ValidateOnSave", New Action(AddressOf doc.Save), AddressOf doc.PrintOut)
 
         SetSetting(setting, "False")
         Dim off = Ui.Run(act)
@@ -220,7 +217,6 @@ Public Class ConnectTests
         Dim [on] = Ui.Run(act)
         SetSetting(setting, "False")
         RemoveHandler word.DocumentBeforePrint, keepPrinting
-        RemoveHandler word.DocumentBeforeClose, keepOpen
 
         Assert.Empty(off)
         Assert.Equal({"The document has changed since these signatures were made:" & vbCrLf & "Signature1"}, [on])
