@@ -87,6 +87,22 @@ Public Class esExcelTests
     End Sub
 
     <Fact>
+    Public Sub H1_Whole_Workbook_stays_checked_over_a_tick_and_a_later_selection()
+        Dim messages = SignNow(Sub(w)
+                                   Dim list = Ui.Field(Of CheckedListBox)(w, "_lstSections")
+                                   list.SetSelected(0, True)
+                                   list.SetItemChecked(0, True)
+                                   list.SetSelected(2, True)
+                                   Ui.Field(Of CheckBox)(w, "_chkWholeDoc").CheckState = CheckState.Checked
+                                   Ui.Press(w, "OK")
+                                   If w.Visible Then Ui.Press(w, "&Cancel")
+                               End Sub)
+
+        Assert.Empty(messages)
+        Assert.Equal("", Sheet(1).OLEObjects(1).Object.TagData)
+    End Sub
+
+    <Fact>
     Public Sub H1_Cancel_adds_nothing()
         SignNow(Sub(w) Ui.Press(w, "&Cancel"))
 
@@ -181,6 +197,17 @@ Public Class esExcelTests
 
         Assert.Equal(before, Digest())
         Assert.NotEqual(before, Digest(""))
+    End Sub
+
+    <Fact>
+    Public Sub H2_A_hashed_sheet_that_is_gone_fails_the_grab_instead_of_grabbing_the_rest()
+        Dim grabber As New Grabber With {.Parent = book, .OrgDocName = "1,4"}
+
+        Dim messages = Ui.Run(Sub() Assert.ThrowsAny(Of Exception)(Sub() CType(New eSignExcel(), eSign.IDocInfo).FeedGrabber(grabber)))
+
+        Assert.Equal({"9 : Subscript out of range"}, messages)
+        Assert.Empty(grabber.Bytes)
+        Assert.Null(app.StatusBar)
     End Sub
 
     <Fact>

@@ -97,6 +97,25 @@ Public Class esWordTests
     End Sub
 
     <Fact>
+    Public Sub F1_Whole_Document_stays_checked_over_a_tick_and_a_later_selection()
+        ShowAuthenticateWindow()
+
+        Dim messages = Ui.Run(AddressOf component.InsertSignBlock,
+            Sub(w)
+                Dim list = Ui.Field(Of CheckedListBox)(w, "_lstSections")
+                list.SetSelected(0, True)
+                list.SetItemChecked(0, True)
+                list.SetSelected(2, True)
+                Ui.Field(Of CheckBox)(w, "_chkWholeDoc").CheckState = CheckState.Checked
+                Ui.Press(w, "OK")
+                If w.Visible Then Ui.Press(w, "Cancel")
+            End Sub)
+
+        Assert.Empty(messages)
+        Assert.Equal("", Field(1).TagData)
+    End Sub
+
+    <Fact>
     Public Sub F1_Freezing_with_an_empty_password_is_refused_and_Cancel_inserts_nothing()
         ShowAuthenticateWindow()
 

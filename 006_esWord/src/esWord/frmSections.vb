@@ -31,9 +31,10 @@ Friend Class frmSections
 		
 		Dim i As Short
 		If chkWholeDoc.CheckState = 1 Then
+			lstSections.ClearSelected()
 			For i = 0 To lstSections.Items.Count - 1
-				' The selection is cleared as well, because lstSections_ItemCheck sets Whole
-				' Document from the selection.
+				' The selection is cleared before any tick, because lstSections_ItemCheck sets
+				' Whole Document from the selection.
 				lstSections.SetSelected(i, False)
 				lstSections.SetItemChecked(i, False)
 			Next i

@@ -204,7 +204,7 @@ L0:
         Dim wbOriginal As Excel.Workbook, wsTempo As Excel.Worksheet, ch As Excel.Chart
         Dim cRn As Object, cCn As Object, CompText As Object, CompText1 As String
         Dim cCol As Short, DebugText As Object, i As Object, shIndex As Short
-        Dim RowsCount As Short, ColsCount As Short
+        Dim RowsCount As Integer, ColsCount As Short
         Dim Cou As Short, HiddenRows As String
 
         arrSheets = GetSheets(StrSheets)
@@ -264,8 +264,8 @@ L0:
                     If Not IsDBNull(coL.Interior.Color) Then
                         DoUpdate(coL.Interior.Color)
                     End If
-                    If Not IsDBNull(coL.Cells(cRn, cCol).Font.Color) Then
-                        DoUpdate(coL.Cells(cRn, cCol).Font.Color)
+                    If Not IsDBNull(coL.Font.Color) Then
+                        DoUpdate(coL.Font.Color)
                     End If
 
                 Next
@@ -372,7 +372,7 @@ nextsp:
 
 
                     For cCn = 1 To UBound(SerValues)
-                        chrtFmla = CompText & SerValues(cCn)
+                        chrtFmla = chrtFmla & SerValues(cCn)
 
                     Next cCn
 
@@ -441,7 +441,7 @@ nextsp:
 
                                             DoUpdate(s)
                                         End If
-                                        On Error GoTo 0
+                                        On Error GoTo L0
                                     End If
                                 End If
                             End If
@@ -461,6 +461,8 @@ L0:
 
         If Err.Number Then
             MsgBox(Err.Number & " : " & Err.Description)
+            instexcel.StatusBar = vbNullString
+            Err.Raise(Err.Number, Err.Source, Err.Description)
         End If
         Err.Clear()
     End Sub

@@ -15,6 +15,7 @@ Friend Class frmSections
         ' Checking Whole Workbook clears every tick and selection. Unchecking it leaves the list
         ' alone.
         If chkWholeDoc.CheckState = System.Windows.Forms.CheckState.Checked Then
+            lstSections.ClearSelected()
 
             For intIndex = 0 To lstSections.Items.Count - 1
                 lstSections.SetSelected(intIndex, False)
