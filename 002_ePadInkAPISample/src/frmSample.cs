@@ -120,7 +120,7 @@ namespace ePadInk_API_Sample
             
             // These indexes are cast straight to the pad library enums when screens are built, so
             // each combo's Items order must match that enum's ordinals.
-            cmbButtonStyle1.SelectedIndex = 9;
+            cmbButtonStyle1.SelectedIndex = 4;
             cmbButtonStyle2.SelectedIndex = 6;
             cmbButtonStyle3.SelectedIndex = 2;
             
@@ -148,12 +148,13 @@ namespace ePadInk_API_Sample
 		{
 			try
 			{
-                // Start stays disabled until screen 1002 has been handled or the connection fails,
-                // so a second run cannot overlap a live one.
+                // Start stays disabled until screen 1002 has been handled or the connection or a
+                // step fails, so a second run cannot overlap a live one.
                 this.btnStart.Enabled = false;               
                 this.picPaper.Image = null;                
+                if (this.bmpPaper != null) this.bmpPaper.Dispose();
                 this.esCapture1.ClearSign();
-                if(isConOpened == 1)//if there is a connection, it close it 1st and then retry
+                if(isConOpened != 0)//if there is a connection, it close it 1st and then retry
                 {
                     pad1.CloseConnection();
                 };
@@ -200,6 +201,7 @@ namespace ePadInk_API_Sample
 			catch(Exception ex)
 			{
 				MessageBox.Show (ex.Message.ToString (), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
+				btnStart.Enabled = true;
 			}
 		}
 
@@ -324,6 +326,7 @@ namespace ePadInk_API_Sample
 				catch(Exception ex)
 				{
 					MessageBox.Show (ex.Message.ToString (), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
+					this.Invoke((Action)(() => { this.btnStart.Enabled = true; }));
 				}
 			}
 			else if (e.screenID == 1002)
@@ -382,6 +385,7 @@ namespace ePadInk_API_Sample
                 catch (Exception ex)
 				{
 					MessageBox.Show (ex.Message.ToString (), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
+					this.Invoke((Action)(() => { this.btnStart.Enabled = true; }));
 				}
 			}
 			else

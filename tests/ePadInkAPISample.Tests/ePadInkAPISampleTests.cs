@@ -26,7 +26,7 @@ public class ePadInkAPISampleTests : IDisposable
     string[] SignThroughThePad(Action<Form> look = null)
     {
         Start.PerformClick();
-        Pad.Press("Accept");
+        Pad.Press("Yes");
         string[] buttons = null;
         Ui.Run(() => Pad.Press("Next"), window =>
         {
@@ -46,7 +46,7 @@ public class ePadInkAPISampleTests : IDisposable
         Assert.Equal(State.On, Pad.Light);
         Assert.Equal(1001, Pad.ScreenID);
         Assert.Equal("Do you require a Newspaper?", Pad.ScreenText);
-        Assert.Equal(new[] { "Accept", "Decline" }, Pad.ScreenButtons);
+        Assert.Equal(new[] { "Yes", "No" }, Pad.ScreenButtons);
         Assert.Equal(FontNameS.COURIER, Pad.FontName);
         Assert.Equal(_TextAlignment.VERTICAL_TOP, Pad.TextAlignment);
         Assert.False(Start.Enabled);
@@ -57,7 +57,7 @@ public class ePadInkAPISampleTests : IDisposable
     {
         Start.PerformClick();
 
-        Pad.Press("Decline");
+        Pad.Press("No");
 
         Assert.Equal(1002, Pad.ScreenID);
         Assert.Equal("Which paper do you prefer?", Pad.ScreenText);
@@ -89,6 +89,35 @@ public class ePadInkAPISampleTests : IDisposable
         Assert.True(name);
         Assert.Equal(new[] { "OK", "Cancel" }, buttons);
         Assert.Equal(1, Capture.IsSigned);
+        Assert.True(Start.Enabled);
+    }
+
+    [Fact]
+    public void B2_A_second_run_releases_the_first_runs_preview()
+    {
+        SignThroughThePad();
+        var first = Ui.Field<PictureBox>(form, "picPaper").Image;
+
+        SignThroughThePad();
+
+        Assert.NotSame(first, Ui.Field<PictureBox>(form, "picPaper").Image);
+        Assert.Throws<ArgumentException>(() => first.Width);
+    }
+
+    [Fact]
+    public void B2_A_background_bitmap_that_is_no_image_is_reported_and_Start_is_enabled_again()
+    {
+        string notAnImage = Path.GetTempFileName();
+        File.WriteAllText(notAnImage, "not a bitmap");
+        Ui.Field<TextBox>(form, "txtBitmap").Text = notAnImage;
+        Start.PerformClick();
+        Pad.Press("Yes");
+
+        var messages = Ui.Run(() => Pad.Press("Next"));
+
+        File.Delete(notAnImage);
+        Assert.Single(messages);
+        Assert.Equal(0, Capture.IsSigned);
         Assert.True(Start.Enabled);
     }
 

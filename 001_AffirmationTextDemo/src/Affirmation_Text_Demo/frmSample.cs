@@ -15,6 +15,7 @@ namespace Affirmation_Text_Demo
 		/// second time.
 		/// </summary>
 		private long isConOpened = 0L;
+		private bool smallFont;
 		private System.Windows.Forms.Label lblText;
 		private System.Windows.Forms.TextBox txtDisplayText;
 		private System.Windows.Forms.Label lblSignature;
@@ -76,7 +77,7 @@ namespace Affirmation_Text_Demo
 			try
             {
                 // Stays disabled for the whole paged run. It is re-enabled only when
-                // OpenConnection fails or when an event arrives on the last screen.
+                // OpenConnection or a pad call fails or when an event arrives on the last screen.
                 btnStart.Enabled = false;
                 // Removes any signature captured in an earlier run before a new run begins.
                 esCapture1.ClearSign();
@@ -84,7 +85,7 @@ namespace Affirmation_Text_Demo
                 //SETAPAPPEARANCE_ALL, SETAPAPPEARANCE_BITMAP, SETAPAPPEARANCE_STATUSTEXT, SETAPAPPEARANCE_COMBOBOX
                 esCapture1.SetSignAppearanceOptions(0x00, 0, 1, 1, 0, 0, 1);
                 //Close the connection for clear out previous signature.
-                if (isConOpened == 1)
+                if (isConOpened != 0)
                 {
                     // A connection still marked open from an earlier run is closed before a new
                     // one is opened.
@@ -99,8 +100,9 @@ namespace Affirmation_Text_Demo
                     //To ON device LED Light 
                     pad1.Light = EPADINKCTRLLib.State.etiStateOn;
                     // The radio choice picks the page set. Both sets start at screen ID 1001, and
-                    // Pad1_OnHandleData checks the same radio buttons again to choose which
+                    // Pad1_OnHandleData reads the choice kept here to choose which
                     // sequence that ID belongs to.
+                    smallFont = rdoSmall.Checked;
                     if (rdoSmall.Checked)
                     {
                         //Small font - 25 characters display per line.
@@ -121,6 +123,7 @@ namespace Affirmation_Text_Demo
             {
 
                 MessageBox.Show(exp.Message.ToString(), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error);
+                btnStart.Enabled = true;
             }
 		}
 		/// <summary>
@@ -167,9 +170,9 @@ namespace Affirmation_Text_Demo
 		/// </summary>
 		private void Pad1_OnHandleData(object sender, AxEPADINKCTRLLib._IPadEvents_OnHandleDataEvent e)
         {
-            // The font choice is read on every event, not stored at start, so the page sequence
-            // follows the radio button's current state.
-            if (rdoSmall.Checked)
+            // The font choice is the one kept at Start, so switching the radio button during a
+            // run leaves that run's page sequence as it is.
+            if (smallFont)
             {
                 try
                 {
@@ -236,7 +239,7 @@ namespace Affirmation_Text_Demo
                     System.Windows.Forms.MessageBox.Show(exp.Message.ToString(), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error);
                 }
             }
-            else if (rdoMedium.Checked)
+            else
             {
                 // Large font splits the same statement into 6 pages (1001 to 1006). Pages break
                 // mid-sentence, for example page 1001 ends with "about the" and page 1002 starts
