@@ -209,6 +209,8 @@ using System.IO;
         {
             Graphics myGraphics = this.CreateGraphics();
             System.Drawing.Size s = this.Size;
+            // A print that was cancelled leaves the earlier image undrawn and undisposed.
+            if (memImage != null) memImage.Dispose();
             memImage = new Bitmap(s.Width, s.Height, myGraphics);
             Graphics memoryGraphics = Graphics.FromImage(memImage);
             IntPtr myDC = myGraphics.GetHdc();

@@ -44,7 +44,7 @@ Module basUtil
 			Case REG_DWORD
 				' For DWords
 				For i = Len(tmpVal) To 1 Step - 1
-					KeyVal = KeyVal & Hex(Asc(Mid(tmpVal, i, 1)))
+					KeyVal = KeyVal & Right("0" & Hex(Asc(Mid(tmpVal, i, 1))), 2)
 				Next 
 				KeyVal = VB6.Format("&h" & KeyVal)
 		End Select

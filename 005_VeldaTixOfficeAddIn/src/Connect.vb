@@ -92,7 +92,7 @@ Public Class Connect
 #Region "MS Office Ribbon Members"
 
     Public Sub MSWordInsertSignatureField(control As IRibbonControl)
-        ' Here only error 429 produces a message. Any other error ends the command silently.
+        ' Error 429 gives the installation message; any other error is shown with its number.
         On Error GoTo ErrHandler
 
         Dim objOffice As Object
@@ -109,10 +109,12 @@ Public Class Connect
         Exit Sub
 ErrHandler:
         ' Error 429 is raised when CreateObject cannot create the COM class. That is reported
-        ' as a broken installation. In the other handlers, any remaining error is shown with
+        ' as a broken installation. As in the other handlers, any remaining error is shown with
         ' its number.
         If Err.Number = 429 Then
             MsgBox("Some of the components of VeldaTix Desktop are not installed properly." & vbCrLf & "Run the VeldaTix Desktop setup again and repair the installation.", MsgBoxStyle.Information, "VeldaTix")
+        Else
+            MsgBox(Err.Number & " : : " & Err.Description, MsgBoxStyle.Information, "VeldaTix")
         End If
     End Sub
 

@@ -67,6 +67,7 @@ L0:
                 End If
             End If
         Next
+        Exit Sub
 L0:
         MsgBox(CStr(Err.Number) & " : : " & Err.Description)
     End Sub

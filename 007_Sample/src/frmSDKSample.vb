@@ -159,6 +159,8 @@ Public Class frmSDKSample
         Dim myGraphics As Graphics = Me.CreateGraphics()
 
         Dim s As Size = Me.Size
+        ' A print that was cancelled leaves the earlier image undrawn and undisposed.
+        If memImage IsNot Nothing Then memImage.Dispose()
         memImage = New Bitmap(s.Width, s.Height, myGraphics)
         Dim memoryGraphics As Graphics = Graphics.FromImage(memImage)
 

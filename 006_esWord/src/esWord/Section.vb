@@ -81,7 +81,7 @@ Module Section
         Dim keyExists As RegistryKey
         keyExists = Registry.CurrentUser.OpenSubKey("Software\VeldaTix\Desktop\8.0\Plug-in Settings\Word", True)
         If keyExists Is Nothing Then
-            Registry.CurrentUser.CreateSubKey("Software\VeldaTix\Desktop\8.0\Plug-in Settings\Word")
+            Registry.CurrentUser.CreateSubKey("Software\VeldaTix\Desktop\8.0\Plug-in Settings\Word").Close()
             keyExists = Registry.CurrentUser.OpenSubKey("Software\VeldaTix\Desktop\8.0\Plug-in Settings\Word", True)
             keyExists.SetValue("Authentication Enabled", "False")
             keyExists.SetValue("Freeze Document", "False")
@@ -89,6 +89,8 @@ Module Section
             keyExists.SetValue("ValidateOnSave", "True")
             keyExists.SetValue("ValidateOnPrint", "True")
             keyExists.SetValue("ValidateOnClose", "False")
+            keyExists.Close()
+        Else
             keyExists.Close()
         End If
         ReadConfigurationEntry = ReadRegValue("Software\VeldaTix\Desktop\8.0\Plug-in Settings\Word", strKey)

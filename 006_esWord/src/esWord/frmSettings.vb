@@ -155,12 +155,12 @@ Friend Class frmSettings
 
             With Me
                 .chkDisable.Top = .Frame3.Top + 10S
-                .fraDefaultOptions.Top = .chkDisable.Bottom + 12S
                 .chkDisable.Height = .chkDisable.PreferredSize.Height
+                .fraDefaultOptions.Top = .chkDisable.Bottom + 12S
 
 
                 .chkSave.Height = .chkSave.PreferredSize.Height
-                .chkPrint.Height = .chkSave.PreferredSize.Height
+                .chkPrint.Height = .chkPrint.PreferredSize.Height
 
                 ' Adds the non-client height (title bar and borders) so the client area ends 10 px
                 ' below OK.
