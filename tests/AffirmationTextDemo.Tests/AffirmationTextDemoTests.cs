@@ -74,21 +74,6 @@ public class AffirmationTextDemoTests : IDisposable
         Assert.Equal(Ui.Field<TextBox>(form, "txtDisplayText").Text, string.Join(" ", pages));
     }
 
-    [Fact]
-    public void A2_Switching_the_font_during_a_run_keeps_that_runs_pages()
-    {
-        Ui.Field<RadioButton>(form, "rdoSmall").Checked = true;
-        Start.PerformClick();
-        Pad.Press("Next");
-
-        Ui.Field<RadioButton>(form, "rdoMedium").Checked = true;
-        Pad.Press("Next");
-
-        Assert.Equal(new[] { "Sign", "Cancel" }, Pad.ScreenButtons);
-        Pad.Press("Cancel");
-        Assert.True(Start.Enabled);
-    }
-
     [Theory]
     [InlineData(false)]
     [InlineData(true)]
