@@ -157,7 +157,7 @@ namespace ePadInk_API_Sample
                 if(isConOpened != 0)//if there is a connection, it close it 1st and then retry
                 {
                     pad1.CloseConnection();
-                };
+                }
 				
                 //open connection to signpad            
                 isConOpened = pad1.OpenConnection();      
@@ -200,7 +200,7 @@ namespace ePadInk_API_Sample
             }
 			catch(Exception ex)
 			{
-				MessageBox.Show (ex.Message.ToString (), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
+				MessageBox.Show (ex.Message, __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
 				btnStart.Enabled = true;
 			}
 		}
@@ -217,7 +217,7 @@ namespace ePadInk_API_Sample
 			}
 			catch(Exception ex)
 			{
-				MessageBox.Show (ex.Message.ToString (), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
+				MessageBox.Show (ex.Message, __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
 			}
 		}
         
@@ -260,7 +260,7 @@ namespace ePadInk_API_Sample
 			}
 			catch(Exception ex)
 			{
-				MessageBox.Show (ex.Message.ToString (), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
+				MessageBox.Show (ex.Message, __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
 			}
 		}
         
@@ -297,7 +297,7 @@ namespace ePadInk_API_Sample
 			}
 			catch(Exception ex)
 			{
-				MessageBox.Show (ex.Message.ToString (), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
+				MessageBox.Show (ex.Message, __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
 			}
 		}
 
@@ -325,7 +325,7 @@ namespace ePadInk_API_Sample
 				}
 				catch(Exception ex)
 				{
-					MessageBox.Show (ex.Message.ToString (), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
+					MessageBox.Show (ex.Message, __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
 					this.Invoke((Action)(() => { this.btnStart.Enabled = true; }));
 				}
 			}
@@ -384,7 +384,7 @@ namespace ePadInk_API_Sample
                 }
                 catch (Exception ex)
 				{
-					MessageBox.Show (ex.Message.ToString (), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
+					MessageBox.Show (ex.Message, __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error); 
 					this.Invoke((Action)(() => { this.btnStart.Enabled = true; }));
 				}
 			}

@@ -92,7 +92,6 @@ using System.IO;
             VeldaTix1.HashData = this.txtHashData.Text;
 
             Color bordercolor = Color.Black;
-            uint BorderColorValue = Convert.ToUInt32(ColorTranslator.ToOle(bordercolor));
 
             // ToOle gives the OLE color value, which is 0 for black.
             VeldaTix1.SetSignAppearanceOptionsEx(Convert.ToUInt32(ColorTranslator.ToOle(bordercolor)), chkSnameValue, chkDateValue, chkLogoValue, chkLocationValue, chkLabelsValue);
@@ -143,7 +142,7 @@ using System.IO;
             {
                 if (chkCross.Checked) VeldaTix1.Cross = eSign3._CrossStatus.CS_YES; else
                     VeldaTix1.Cross = eSign3._CrossStatus.CS_NO;
-            };
+            }
 
             // The current text is assigned again so VerifyContents compares it with the text bound
             // at signing.
@@ -244,13 +243,12 @@ using System.IO;
                 signData = VeldaTix1.GetSignData();
 
                 MessageBox.Show(signData, "VeldaTix", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
-            };
+            }
         }
 
         private void cmdOpenSign_Click(object sender, System.EventArgs e)
         {
             Color bordercolor = Color.Black;
-            uint BorderColorValue = Convert.ToUInt32(ColorTranslator.ToOle(bordercolor));
 
             VeldaTix1.SetSignAppearanceOptionsEx(Convert.ToUInt32(ColorTranslator.ToOle(bordercolor)), chkSnameValue, chkDateValue, chkLogoValue, chkLocationValue, chkLabelsValue);
 
@@ -286,7 +284,7 @@ using System.IO;
                 VeldaTix1.SaveToFile(sPath + "\\sample.jpg", 170, 110, eSign3.FILETYPE.FT_JPG);
 
                 MessageBox.Show("Saved the signature image as " + sPath + "\\sample.jpg" + ".", "VeldaTix", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
-            };
+            }
         }
     }
 }

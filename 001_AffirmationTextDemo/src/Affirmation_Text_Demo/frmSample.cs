@@ -122,7 +122,7 @@ namespace Affirmation_Text_Demo
             catch (Exception exp)
             {
 
-                MessageBox.Show(exp.Message.ToString(), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error);
+                MessageBox.Show(exp.Message, __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error);
                 btnStart.Enabled = true;
             }
 		}
@@ -157,7 +157,7 @@ namespace Affirmation_Text_Demo
 			catch (Exception exp)
 			{
 				
-				System.Windows.Forms.MessageBox.Show(exp.Message.ToString(),__MSGBOX_CAPTION,MessageBoxButtons.OK,MessageBoxIcon.Error);
+				System.Windows.Forms.MessageBox.Show(exp.Message,__MSGBOX_CAPTION,MessageBoxButtons.OK,MessageBoxIcon.Error);
 			}
 		}
 		#endregion
@@ -236,7 +236,7 @@ namespace Affirmation_Text_Demo
                 }
                 catch (Exception exp)
                 {
-                    System.Windows.Forms.MessageBox.Show(exp.Message.ToString(), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error);
+                    System.Windows.Forms.MessageBox.Show(exp.Message, __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error);
                 }
             }
             else
@@ -338,7 +338,7 @@ namespace Affirmation_Text_Demo
                 }
                 catch (Exception exp)
                 {
-                    System.Windows.Forms.MessageBox.Show(exp.Message.ToString(), __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error);
+                    System.Windows.Forms.MessageBox.Show(exp.Message, __MSGBOX_CAPTION, MessageBoxButtons.OK, MessageBoxIcon.Error);
                 }
             }
         }
