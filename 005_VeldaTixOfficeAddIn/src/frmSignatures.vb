@@ -10,7 +10,7 @@ Public Class frmSignatures
         Me.Close()
     End Sub
 
-    Private Sub frmSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSignatures_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim nextName As String
         Me.AutoScaleMode = AutoScaleMode.Dpi
         Using g As System.Drawing.Graphics = Me.CreateGraphics()
@@ -24,7 +24,7 @@ Public Class frmSignatures
         End Using
         ' Any error while reading the document ends the scan silently, keeping entries already
         ' listed.
-        On Error GoTo L0
+        On Error GoTo EndScan
         For Each ish In MSWordObject.ActiveDocument.InlineShapes
             ' Only unsigned eSign OLE fields are listed; AlternativeText is both the shown name
             ' and the key matched later.
@@ -36,22 +36,22 @@ Public Class frmSignatures
         If Me.lstSignatures.Items.Count > 0 Then
             Me.lstSignatures.SelectedIndex = 0
         End If
-L0:
+EndScan:
     End Sub
 
     Private Sub cmdSign_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSign.Click
-        On Error GoTo L0
+        On Error GoTo Done
         ' With no selection the dialog stays open and Cancelled and SignName stay unchanged.
         If Me.lstSignatures.SelectedIndex >= 0 Then
             Cancelled = False
             SignName = Me.lstSignatures.Text
             Me.Close()
         End If
-    L0:
+    Done:
     End Sub
 
     Private Sub lstSignatures_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstSignatures.SelectedIndexChanged
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         Dim sign_name As String
         For Each ish In MSWordObject.ActiveDocument.InlineShapes
@@ -68,7 +68,7 @@ L0:
             End If
         Next
         Exit Sub
-L0:
+ErrHandler:
         MsgBox(CStr(Err.Number) & " : : " & Err.Description)
     End Sub
     Private Sub SetAllFonts(ByVal parent As System.Windows.Forms.Control, ByVal fontSize As Single)
