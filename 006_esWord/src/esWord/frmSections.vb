@@ -30,7 +30,7 @@ Friend Class frmSections
 	Private Sub chkWholeDoc_CheckStateChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles chkWholeDoc.CheckStateChanged
 		
 		Dim i As Short
-		If chkWholeDoc.CheckState = 1 Then
+		If chkWholeDoc.CheckState = System.Windows.Forms.CheckState.Checked Then
 			lstSections.ClearSelected()
 			For i = 0 To lstSections.Items.Count - 1
 				' The selection is cleared before any tick, because lstSections_ItemCheck sets
@@ -69,7 +69,7 @@ Friend Class frmSections
 			txtPassword.Focus()
 		Else
 			'If section number is empty, get array of selected section numbers
-			If chkWholeDoc.CheckState = 0 Then
+			If chkWholeDoc.CheckState = System.Windows.Forms.CheckState.Unchecked Then
 				For l_intCount = 1 To WordObj.ActiveDocument.Sections.Count
 					' The list index is the section number minus one, so checked items 0 and 2
 					' give "1,3". The first match gets no comma because the starting Nothing
@@ -114,10 +114,9 @@ Friend Class frmSections
 	
 	Private Sub frmSections_KeyDown(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		
 		' HELP
-		If KeyCode = 112 Then
+		If KeyCode = System.Windows.Forms.Keys.F1 Then
 			Call cmdHelp_Click(cmdHelp, New System.EventArgs())
 		End If
 		

@@ -98,11 +98,11 @@ Friend Class frmSettings
         Dim retText As String
 
         Using gr As System.Drawing.Graphics = Me.CreateGraphics()
-            Dim cpy As Single = gr.DpiX
+            Dim currentDpi As Single = gr.DpiX
             ' Above 96 DPI the fonts shrink in proportion, e.g. at 120 DPI the factor is 1.25,
             ' giving 8 / 1.25 = 6.4 pt. Only child controls change; the form's own font is left as
             ' is.
-            If cpy > 96 Then
+            If currentDpi > 96 Then
                 Dim factor As Single = gr.DpiX / 96
                 Dim newFontSize As Single = 8 / factor
                 SetAllFonts(Me, newFontSize)

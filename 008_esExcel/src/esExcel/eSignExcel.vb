@@ -19,7 +19,7 @@ Namespace esExcel
     Private md5Crypto As New MD5CryptoServiceProvider
     Private Sub eSign()
 
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         Dim Message As String
         If Found > 1 Then
@@ -82,7 +82,7 @@ Namespace esExcel
 
         End If
         Exit Sub
-L0:
+ErrHandler:
 
         IsFirstHash = False
         If Err.Number = 457 Then
@@ -129,14 +129,14 @@ L0:
         instexcel = GetObject(, "Excel.Application")
         instexcel.StatusBar = "Photographing the information..."
 
-        On Error GoTo L0
+        On Error GoTo HashLookedUp
         If StrXlName = "" Then
             StrXlName = SignObj.GetParent.FullName
         End If
         Dim i As Int16
         Dim hashC1 As eSignExcel = HasherCollection(StrXlName)
 
-L0:
+HashLookedUp:
         Dim SerializedHash As String
         Dim Srn_arr() As Byte
         If Err.Number = 5 Then
@@ -218,7 +218,7 @@ L0:
         instexcel = GetObject(, "excel.application")
 
         Dim arr1 As Object, arr As String, spInd As Short, ArrInd As Short
-        Dim ggg As String, ColorofFont As Object
+        Dim namePrefix As String, ColorofFont As Object
         Dim oleO As Excel.OLEObject
         Dim Scount As Short
         For spInd = 1 To UBound(arrSheets)
@@ -270,7 +270,7 @@ L0:
 
                 Next
             Next
-            On Error GoTo L0
+            On Error GoTo ErrHandler
             instexcel.StatusBar = "Searching for Shapes..."
             Cou = 0
             Cou = wsTempo.Shapes.Count
@@ -343,10 +343,10 @@ nextsp:
             wsTempo = instexcel.ActiveWorkbook.Sheets(shIndex)
             cl = 0
             For sp = 1 To wsTempo.Shapes.Count
-                ggg = wsTempo.Shapes.Item(sp).Name
-                ggg = Mid(ggg, 1, 5)
-                If ggg = "Chart" Then
-                    DoUpdate(ggg)
+                namePrefix = wsTempo.Shapes.Item(sp).Name
+                namePrefix = Mid(namePrefix, 1, 5)
+                If namePrefix = "Chart" Then
+                    DoUpdate(namePrefix)
                     cl = cl + 1
                 End If
             Next sp
@@ -441,7 +441,7 @@ nextsp:
 
                                             DoUpdate(s)
                                         End If
-                                        On Error GoTo L0
+                                        On Error GoTo ErrHandler
                                     End If
                                 End If
                             End If
@@ -455,7 +455,7 @@ nextsp:
         instexcel.StatusBar = "Ready"
 
         Exit Sub
-L0:
+ErrHandler:
         wbOriginal = Nothing
         wsTempo = Nothing
 

@@ -75,7 +75,6 @@ Friend Class frmSections
     End Sub
     Private Sub frmSections_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.KeyData \ &H10000
         If KeyCode = System.Windows.Forms.Keys.F1 Then
             cmdHelp_Click(cmdHelp, New System.EventArgs())
         End If
